@@ -272,6 +272,23 @@ Public Class ICBinSmry
     Private Sub CompanyProfileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CompanyProfileToolStripMenuItem.Click
         If Not DataGridView1.Rows.Count > 0 Then MsgBox("No Data Exist to Export!") : Exit Sub
         ''''
+        Dim sFile As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), Me.Name & ".xlsx")
+        Dim nCol As Integer = 0
+        Using wb As New ClosedXML.Excel.XLWorkbook
+            With wb.Worksheets.Add(Me.Name)
+                For i As Integer = 0 To DataGridView1.Columns.Count - 1
+                    If DataGridView1.Columns(i).Visible Then
+                        nCol = nCol + 1
+                        .Cell(1, nCol).Value = DataGridView1.Columns(i).HeaderText
+                        For ix As Integer = 0 To DataGridView1.Rows.Count - 1
+                            .Cell(ix + 2, nCol).Value = DataGridView1.Rows(ix).Cells(i).Value
+                        Next
+                    End If
+                Next
+            End With
+            wb.SaveAs(sFile)
+        End Using
+        MsgBox("Exported to " & sFile)
         ''''
     End Sub
     Private Sub ExitToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem2.Click
