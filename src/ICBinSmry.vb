@@ -195,7 +195,7 @@ Public Class ICBinSmry
         End With
 
         On Error Resume Next
-        tbalqty.Text = dtTable.Compute("sum(qty)", "")
+        tbalqty.Text = dtTable.Compute("sum(qty)", "").ToString
         On Error GoTo 0
         For ix = 0 To DataGridView1.Rows.Count - 1
             If IsDBNull(DataGridView1.Rows(ix).Cells("qty").Value) Then Continue For
