@@ -33,7 +33,7 @@ Public Class ICBinSmry
                 Return MyBase.ProcessCmdKey(msg, keyData)
         End Select
     End Function
-    Private Sub NActiveList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ICBinSmry_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim versionInfo As FileVersionInfo = FileVersionInfo.GetVersionInfo(Application.ExecutablePath)
         Dim Version As String = versionInfo.FileVersion
         Dim n As Integer
@@ -64,13 +64,13 @@ Public Class ICBinSmry
         '
         '
     End Sub
-    Private Sub h_acctcdfm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles h_itemcdfm.Click
+    Private Sub h_itemcdfm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles h_itemcdfm.Click
         itemcdfm.Text = HelpShow("itemcode", Me.Name, itemcdfm.Text, "itemcode", sBranCode, "")
         itemcdfm.Focus()
         Exit Sub
     End Sub
 
-    Private Sub acctcdfm_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles itemcdfm.KeyDown
+    Private Sub itemcdfm_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles itemcdfm.KeyDown
         ''''item code
         Select Case e.KeyCode
             Case Keys.F2
@@ -247,7 +247,7 @@ Public Class ICBinSmry
             Exit Sub
         End If
     End Sub
-    Private Sub NActiveList_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+    Private Sub ICBinSmry_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         Cursor = Cursors.Default
     End Sub
 
