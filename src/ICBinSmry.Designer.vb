@@ -27,8 +27,8 @@ Partial Class ICBinSmry
         Me.Label3 = New System.Windows.Forms.Label
         Me.tbalqty = New System.Windows.Forms.TextBox
         Me.MenuStrip = New System.Windows.Forms.MenuStrip
-        Me.GeneralLedgerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.CompanyProfileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.FileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.ExportToExcelToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator
         Me.ExitToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem
         Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -38,7 +38,7 @@ Partial Class ICBinSmry
         Me.cmdPrnt = New System.Windows.Forms.ToolStripButton
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
         Me.cmdExt = New System.Windows.Forms.ToolStripButton
-        Me.PanelAcct = New System.Windows.Forms.Panel
+        Me.PanelCriteria = New System.Windows.Forms.Panel
         Me.BranDefault = New System.Windows.Forms.Button
         Me.BranAll = New System.Windows.Forms.Button
         Me.Label2 = New System.Windows.Forms.Label
@@ -57,7 +57,7 @@ Partial Class ICBinSmry
         Me.Panel1.SuspendLayout()
         Me.MenuStrip.SuspendLayout()
         Me.ToolStrip.SuspendLayout()
-        Me.PanelAcct.SuspendLayout()
+        Me.PanelCriteria.SuspendLayout()
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -101,25 +101,25 @@ Partial Class ICBinSmry
         'MenuStrip
         '
         Me.MenuStrip.BackColor = System.Drawing.Color.Lavender
-        Me.MenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GeneralLedgerToolStripMenuItem, Me.ExitToolStripMenuItem})
+        Me.MenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem, Me.ExitToolStripMenuItem})
         Me.MenuStrip.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip.Name = "MenuStrip"
         Me.MenuStrip.Size = New System.Drawing.Size(983, 24)
         Me.MenuStrip.TabIndex = 310
         Me.MenuStrip.Text = "MenuStrip"
         '
-        'GeneralLedgerToolStripMenuItem
+        'FileToolStripMenuItem
         '
-        Me.GeneralLedgerToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CompanyProfileToolStripMenuItem, Me.ToolStripSeparator8, Me.ExitToolStripMenuItem2})
-        Me.GeneralLedgerToolStripMenuItem.Name = "GeneralLedgerToolStripMenuItem"
-        Me.GeneralLedgerToolStripMenuItem.Size = New System.Drawing.Size(37, 20)
-        Me.GeneralLedgerToolStripMenuItem.Text = "&File"
+        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExportToExcelToolStripMenuItem, Me.ToolStripSeparator8, Me.ExitToolStripMenuItem2})
+        Me.FileToolStripMenuItem.Name = "FileToolStripMenuItem"
+        Me.FileToolStripMenuItem.Size = New System.Drawing.Size(37, 20)
+        Me.FileToolStripMenuItem.Text = "&File"
         '
-        'CompanyProfileToolStripMenuItem
+        'ExportToExcelToolStripMenuItem
         '
-        Me.CompanyProfileToolStripMenuItem.Name = "CompanyProfileToolStripMenuItem"
-        Me.CompanyProfileToolStripMenuItem.Size = New System.Drawing.Size(150, 22)
-        Me.CompanyProfileToolStripMenuItem.Text = "Export to Excel"
+        Me.ExportToExcelToolStripMenuItem.Name = "ExportToExcelToolStripMenuItem"
+        Me.ExportToExcelToolStripMenuItem.Size = New System.Drawing.Size(150, 22)
+        Me.ExportToExcelToolStripMenuItem.Text = "Export to Excel"
         '
         'ToolStripSeparator8
         '
@@ -189,29 +189,29 @@ Partial Class ICBinSmry
         Me.cmdExt.Text = "&Close"
         Me.cmdExt.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
         '
-        'PanelAcct
+        'PanelCriteria
         '
-        Me.PanelAcct.BackColor = System.Drawing.Color.White
-        Me.PanelAcct.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.PanelAcct.Controls.Add(Me.BranDefault)
-        Me.PanelAcct.Controls.Add(Me.BranAll)
-        Me.PanelAcct.Controls.Add(Me.Label2)
-        Me.PanelAcct.Controls.Add(Me.RadioButton2)
-        Me.PanelAcct.Controls.Add(Me.RadioButton1)
-        Me.PanelAcct.Controls.Add(Me.h_brandcdfm)
-        Me.PanelAcct.Controls.Add(Me.Label10)
-        Me.PanelAcct.Controls.Add(Me.brandcdfm)
-        Me.PanelAcct.Controls.Add(Me.BranchList)
-        Me.PanelAcct.Controls.Add(Me.h_itemcdfm)
-        Me.PanelAcct.Controls.Add(Me.Label5)
-        Me.PanelAcct.Controls.Add(Me.itemcdfm)
-        Me.PanelAcct.Controls.Add(Me.Label1)
-        Me.PanelAcct.Controls.Add(Me.dateto)
-        Me.PanelAcct.Dock = System.Windows.Forms.DockStyle.Top
-        Me.PanelAcct.Location = New System.Drawing.Point(0, 62)
-        Me.PanelAcct.Name = "PanelAcct"
-        Me.PanelAcct.Size = New System.Drawing.Size(983, 104)
-        Me.PanelAcct.TabIndex = 312
+        Me.PanelCriteria.BackColor = System.Drawing.Color.White
+        Me.PanelCriteria.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.PanelCriteria.Controls.Add(Me.BranDefault)
+        Me.PanelCriteria.Controls.Add(Me.BranAll)
+        Me.PanelCriteria.Controls.Add(Me.Label2)
+        Me.PanelCriteria.Controls.Add(Me.RadioButton2)
+        Me.PanelCriteria.Controls.Add(Me.RadioButton1)
+        Me.PanelCriteria.Controls.Add(Me.h_brandcdfm)
+        Me.PanelCriteria.Controls.Add(Me.Label10)
+        Me.PanelCriteria.Controls.Add(Me.brandcdfm)
+        Me.PanelCriteria.Controls.Add(Me.BranchList)
+        Me.PanelCriteria.Controls.Add(Me.h_itemcdfm)
+        Me.PanelCriteria.Controls.Add(Me.Label5)
+        Me.PanelCriteria.Controls.Add(Me.itemcdfm)
+        Me.PanelCriteria.Controls.Add(Me.Label1)
+        Me.PanelCriteria.Controls.Add(Me.dateto)
+        Me.PanelCriteria.Dock = System.Windows.Forms.DockStyle.Top
+        Me.PanelCriteria.Location = New System.Drawing.Point(0, 62)
+        Me.PanelCriteria.Name = "PanelCriteria"
+        Me.PanelCriteria.Size = New System.Drawing.Size(983, 104)
+        Me.PanelCriteria.TabIndex = 312
         '
         'BranDefault
         '
@@ -375,7 +375,7 @@ Partial Class ICBinSmry
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(983, 593)
         Me.Controls.Add(Me.DataGridView1)
-        Me.Controls.Add(Me.PanelAcct)
+        Me.Controls.Add(Me.PanelCriteria)
         Me.Controls.Add(Me.ToolStrip)
         Me.Controls.Add(Me.MenuStrip)
         Me.Controls.Add(Me.Panel1)
@@ -389,8 +389,8 @@ Partial Class ICBinSmry
         Me.MenuStrip.PerformLayout()
         Me.ToolStrip.ResumeLayout(False)
         Me.ToolStrip.PerformLayout()
-        Me.PanelAcct.ResumeLayout(False)
-        Me.PanelAcct.PerformLayout()
+        Me.PanelCriteria.ResumeLayout(False)
+        Me.PanelCriteria.PerformLayout()
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
@@ -400,8 +400,8 @@ Partial Class ICBinSmry
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents tbalqty As System.Windows.Forms.TextBox
     Friend WithEvents MenuStrip As System.Windows.Forms.MenuStrip
-    Friend WithEvents GeneralLedgerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CompanyProfileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportToExcelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ExitToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -411,7 +411,7 @@ Partial Class ICBinSmry
     Friend WithEvents cmdPrnt As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents cmdExt As System.Windows.Forms.ToolStripButton
-    Friend WithEvents PanelAcct As System.Windows.Forms.Panel
+    Friend WithEvents PanelCriteria As System.Windows.Forms.Panel
     Friend WithEvents h_brandcdfm As System.Windows.Forms.Button
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents brandcdfm As System.Windows.Forms.TextBox

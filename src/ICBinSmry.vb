@@ -269,7 +269,7 @@ Public Class ICBinSmry
         On Error GoTo 0
     End Sub
 
-    Private Sub CompanyProfileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CompanyProfileToolStripMenuItem.Click
+    Private Sub ExportToExcelToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportToExcelToolStripMenuItem.Click
         If Not DataGridView1.Rows.Count > 0 Then MsgBox("No Data Exist to Export!") : Exit Sub
         ''''
         Dim sFile As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), Me.Name & ".xlsx")

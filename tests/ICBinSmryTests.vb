@@ -150,7 +150,7 @@ Public Class ICBinSmryTests
         IO.File.Delete(sFile)
         Shown()
         Assert.Equal("Data not exist for selected criteria", MsgText(Modal(AddressOf f.cmdPrnt.PerformClick)))
-        Assert.Equal("No Data Exist to Export!", MsgText(Modal(AddressOf f.CompanyProfileToolStripMenuItem.PerformClick)))
+        Assert.Equal("No Data Exist to Export!", MsgText(Modal(AddressOf f.ExportToExcelToolStripMenuItem.PerformClick)))
         Assert.False(IO.File.Exists(sFile))
         f.itemcdfm.Text = "NONE"
         f.cmdShowReport.PerformClick()
@@ -206,7 +206,7 @@ Public Class ICBinSmryTests
         Dim sFile As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "ICBinSmry.xlsx")
         Shown()
         f.cmdShowReport.PerformClick()
-        Assert.Equal("Exported to " & sFile, MsgText(Modal(AddressOf f.CompanyProfileToolStripMenuItem.PerformClick)))
+        Assert.Equal("Exported to " & sFile, MsgText(Modal(AddressOf f.ExportToExcelToolStripMenuItem.PerformClick)))
         Using wb As New ClosedXML.Excel.XLWorkbook(sFile)
             Dim ws = wb.Worksheet(1)
             Dim Row = Function(n As Integer) String.Join(";", ws.Row(n).Cells(1, 8).Select(Function(c) c.GetString))
