@@ -13,10 +13,10 @@ Public Class ICBinSmry
     Dim AlowExport As Boolean
     Dim AlowEmail As Boolean
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
-        Dim KeyCode As Integer = CType(msg.WParam.ToInt32, System.Windows.Forms.Keys)
+        Dim KeyCode As Integer = msg.WParam.ToInt32
         Select Case KeyCode
             Case System.Windows.Forms.Keys.Enter
-                Select Case Me.ActiveControl.GetType.Name.Trim.ToString.ToUpper
+                Select Case Me.ActiveControl.GetType.Name.Trim.ToUpper
                     Case "TextBox".ToUpper
                         System.Windows.Forms.SendKeys.Send("{tab}")
                         Return True
@@ -96,12 +96,11 @@ Public Class ICBinSmry
     End Sub
     Private Sub cmdShowReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdShowReport.Click
         Dim itm As Object
-        Dim n, ix, ndays As Integer
+        Dim ix, ndays As Integer
         '
         mdateto = dateto.Value
         '
         If sReportLimitDays <> 0 Then
-            ndays = 0
             ndays = DateDiff(DateInterval.Day, mdateto, Now)
             ndays = ndays + 1
             If ndays > sReportLimitDays Then
@@ -160,7 +159,6 @@ Public Class ICBinSmry
         End If
         mQuery = mQuery & "order by a.brancode,a.itemcode "
         '
-        dtTable = New DataTable("RptTable")
         dtTable = getdataseq(dsnCompType, dsnCompStr, mQuery)
         dtTable.AcceptChanges()
         '
@@ -237,7 +235,6 @@ Public Class ICBinSmry
         End If
         If destout = 1 Or destout = 2 Then
             Cursor = Cursors.Default
-            sHTML = ""
             sHTML = ConvertToHtmlFile()
             Cursor = Cursors.Default
             With New ShowHTMLRpt
@@ -319,7 +316,6 @@ Public Class ICBinSmry
         Next
     End Sub
     Private Function ConvertToHtmlFile() As String
-        Dim sHTML As String = ""
         Dim db As New StringBuilder
         db.Append("<html xmlns='http://www.w3.org/1999/xhtml'>")
         db.Append("<head>")
@@ -336,10 +332,6 @@ Public Class ICBinSmry
         db.Append("<center><h1>" & scompnameprint & "</center></h1>")
         db.Append("<center><h3>Bin Summary As On Dated : " & Format(dateto.Value, sDTDefaultFMT) & "</center></h3>")
         db.Append("<br />")
-        Dim cols As String = ""
-        cols = "ROWID,CTRLDESC,BRANCODE,LOCADESC,ITEMCODE,ITEMDESC,BRANDDESC,PKNGUNIT,QTY"
-        Dim rcols As String = ""
-        rcols = "ROWID,QTY"
         db.Append("<p class='ex1'>")
         db.Append("<table width='100%' align='center' border='1px' cellpadding='5' cellspacing='0' ")
         db.Append("style='border: solid 1px blue; font-size: x-small;'>")
@@ -409,8 +401,7 @@ Public Class ICBinSmry
         db.Append("</p>")
         db.Append("</body>")
         db.Append("</html>")
-        sHTML = db.ToString
-        Return sHTML
+        Return db.ToString
     End Function
     Private Sub cmdPrvw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Call RefrPrnt(1)
